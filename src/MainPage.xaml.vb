@@ -39,7 +39,7 @@ Partial Public Class MainPage
 			.Line ="line1"
 						})
 		LookupList.Add(New REF_Facility_LDS_Line() With {
-			.ID =1,	
+			.ID =2,	
 			.Line ="line2"	})
 		Return LookupList
 	End Function
