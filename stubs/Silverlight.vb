@@ -1,5 +1,4 @@
 ' Stand-in for the Silverlight run-time and plug-in: a plain one that draws nothing.
-Imports System.Xml.Linq
 
 Namespace System.Windows
 	Public Class Application
